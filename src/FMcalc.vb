@@ -261,13 +261,14 @@ Public Class FMcalc
                 minus(icalc) = 1
             End If
         Next
-        If test.GetUpperBound(0) = 0 Then       '計算式が無ければ何も出力しない
+        If Len(strInput(intCalCnts)) = 0 Then       '計算式が無ければ何も出力しない
             MsgBox("数式を入力してください。")
             Exit Sub
         End If
         Dim fCnt As Integer
         For fCnt = 1 To test.GetUpperBound(0)
             target01 = factor(test(fCnt))       '分離した数値を因数分解
+            If target01 Is Nothing Then Exit Sub
             rb = target01.GetUpperBound(0)
             cmds = RPnotation(target01)          '因数分解した数を逆ポーランドにする
             Dim rbcnt As Integer
@@ -511,11 +512,11 @@ Public Class FMcalc
             targetStr(i) = p01(i)
         Next
 
-        ' Unbalanced brackets only raise a message; the tokens are still returned and calculate
-        ' carries on.
+        ' Unbalanced brackets raise a message and return Nothing, and calculate stops there.
         If kakko = 0 Then
         Else
             MsgBox("括弧の数がおかしい")
+            Exit Function
         End If
 
         factor = targetStr
@@ -584,8 +585,8 @@ Public Class FMcalc
                     res(cmdu) = strtest(rpu)
                 Case 0               '右括弧を読んだらスタックにある記号を左括弧まで取り出す
                     kakkoPos = stu
-                    ' Requires a matching "(" on the stack; factor only warns about unbalanced
-                    ' brackets.
+                    ' Requires a matching "(" on the stack; calculate stops before this when
+                    ' factor finds unbalanced brackets.
                     Do While para(kakkoPos) <> "("
                         kakkoPos = kakkoPos - 1
                     Loop
