@@ -516,7 +516,7 @@ Public Class FMcalc
         If kakko = 0 Then
         Else
             MsgBox("括弧の数がおかしい")
-            Exit Function
+            Return Nothing
         End If
 
         factor = targetStr
