@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' Drives the real FMcalc, made by the application framework's start and shown, through its own
 ' controls: buttons by PerformClick, keys as window messages handed to the display's WndProc.
 Public Class FMcalcTests
