@@ -273,7 +273,7 @@ Public Class FMcalc
             cmds = RPnotation(target01)          '因数分解した数を逆ポーランドにする
             Dim rbcnt As Integer
             Dim i As Integer
-            If cmds.GetUpperBound(0) = 0 Then
+            If cmds Is Nothing OrElse cmds.GetUpperBound(0) = 0 Then
                 'もし数がない場合
                 MsgBox("数式がおかしいです。")
                 Exit Sub
@@ -290,9 +290,17 @@ Public Class FMcalc
                 For i = 1 To cmds.GetUpperBound(0)
                     Select Case getPriority(cmds(i))
                         Case 3
+                            If IsNumeric(cmds(i)) = False Then
+                                MsgBox("数式がおかしいです。")
+                                Exit Sub
+                            End If
                             rbcnt = rbcnt + 1
                             strtest(rbcnt) = CDbl(cmds(i))
                         Case 2
+                            If rbcnt < 2 Then
+                                MsgBox("数式がおかしいです。")
+                                Exit Sub
+                            End If
                             Select Case cmds(i)
                                 Case "×", "*"
                                     strtest(rbcnt - 1) = strtest(rbcnt - 1) * strtest(rbcnt)
@@ -585,10 +593,11 @@ Public Class FMcalc
                     res(cmdu) = strtest(rpu)
                 Case 0               '右括弧を読んだらスタックにある記号を左括弧まで取り出す
                     kakkoPos = stu
-                    ' Requires a matching "(" on the stack; calculate stops before this when
-                    ' factor finds unbalanced brackets.
+                    ' Without a matching "(" on the stack, as in "1)＋(2", returns Nothing and
+                    ' calculate shows a message.
                     Do While para(kakkoPos) <> "("
                         kakkoPos = kakkoPos - 1
+                        If kakkoPos < 0 Then Return Nothing
                     Loop
                     For popu = stu To kakkoPos + 1 Step -1
                         cmdu = cmdu + 1

@@ -129,7 +129,7 @@ Public Class FMcalcTests
     End Sub
 
     <Fact>
-    Public Sub UnbalancedBracketsWarnOnceAndKeepTheExpression()
+    Public Sub MalformedExpressionsWarnOnceAndKeepTheExpression()
         Press("(4")
         calc.btnExe.PerformClick()
         Assert.Equal("括弧の数がおかしい|", seen)
@@ -137,6 +137,13 @@ Public Class FMcalcTests
         Press(")")
         calc.btnExe.PerformClick()
         Assert.Equal("(4)" & vbCrLf & "=4", calc.txtDisplay.Text)
+        For Each bad In {"1)＋(2", "2×－3", "1．2．3×2"}
+            Press(bad)
+            calc.btnExe.PerformClick()
+            Assert.Equal(bad.Replace("．", "."), calc.txtDisplay.Text)
+            calc.btnAc.PerformClick()
+        Next
+        Assert.Equal("括弧の数がおかしい|数式がおかしいです。|数式がおかしいです。|数式がおかしいです。|", seen)
     End Sub
 
     <Fact>
