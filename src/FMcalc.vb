@@ -345,11 +345,14 @@ Public Class FMcalc
             dblRslt(intCalCnts) = dblRslt(intCalCnts) + minus(icalc)
         Next
         ' The result line is appended to the same slot, and then intCalCnts moves to a fresh empty
-        ' slot. Slots run from 0 to 1000, so after 1001 calculations strInput(intCalCnts) is out
-        ' of range.
+        ' slot; both arrays grow when the slots run out.
         strInput(intCalCnts) = strInput(intCalCnts) + vbCrLf + "=" + CStr(dblRslt(intCalCnts))
         txtDisplay.Text = strInput(intCalCnts)
         intCalCnts += 1
+        If intCalCnts > strInput.GetUpperBound(0) Then
+            ReDim Preserve strInput(intCalCnts * 2)
+            ReDim Preserve dblRslt(intCalCnts * 2)
+        End If
         ' The caret mirror restarts at 0 for the empty slot. The old result stays visible until
         ' the next key or button replaces the text.
         intCaret = 0
