@@ -28,7 +28,7 @@ Public Class FMcalc
         intCaret = 0
     End Sub
 
-    Private Sub btnShift_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOFF.Click
+    Private Sub btnOFF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOFF.Click
         Me.Close()
 
     End Sub
