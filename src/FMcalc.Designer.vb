@@ -33,7 +33,7 @@ Partial Class FMcalc
         Me.btn3 = New System.Windows.Forms.Button()
         Me.btn2 = New System.Windows.Forms.Button()
         Me.btn1 = New System.Windows.Forms.Button()
-        Me.Button9 = New System.Windows.Forms.Button()
+        Me.btnPoint = New System.Windows.Forms.Button()
         Me.btn0 = New System.Windows.Forms.Button()
         Me.btnMultiply = New System.Windows.Forms.Button()
         Me.btnsm = New System.Windows.Forms.Button()
@@ -172,17 +172,17 @@ Partial Class FMcalc
         Me.btn1.Text = "1"
         Me.btn1.UseVisualStyleBackColor = False
         '
-        'Button9
+        'btnPoint
         '
-        Me.Button9.BackColor = System.Drawing.Color.Black
-        Me.Button9.Font = New System.Drawing.Font("MS UI Gothic", 16.0!)
-        Me.Button9.ForeColor = System.Drawing.SystemColors.ButtonHighlight
-        Me.Button9.Location = New System.Drawing.Point(81, 190)
-        Me.Button9.Name = "Button9"
-        Me.Button9.Size = New System.Drawing.Size(58, 33)
-        Me.Button9.TabIndex = 8
-        Me.Button9.Text = "．"
-        Me.Button9.UseVisualStyleBackColor = False
+        Me.btnPoint.BackColor = System.Drawing.Color.Black
+        Me.btnPoint.Font = New System.Drawing.Font("MS UI Gothic", 16.0!)
+        Me.btnPoint.ForeColor = System.Drawing.SystemColors.ButtonHighlight
+        Me.btnPoint.Location = New System.Drawing.Point(81, 190)
+        Me.btnPoint.Name = "btnPoint"
+        Me.btnPoint.Size = New System.Drawing.Size(58, 33)
+        Me.btnPoint.TabIndex = 8
+        Me.btnPoint.Text = "．"
+        Me.btnPoint.UseVisualStyleBackColor = False
         '
         'btn0
         '
@@ -365,7 +365,7 @@ Partial Class FMcalc
         Me.GroupBox1.Controls.Add(Me.btnsm)
         Me.GroupBox1.Controls.Add(Me.btnMultiply)
         Me.GroupBox1.Controls.Add(Me.btn0)
-        Me.GroupBox1.Controls.Add(Me.Button9)
+        Me.GroupBox1.Controls.Add(Me.btnPoint)
         Me.GroupBox1.Controls.Add(Me.btn1)
         Me.GroupBox1.Controls.Add(Me.btn2)
         Me.GroupBox1.Controls.Add(Me.btn3)
@@ -413,7 +413,7 @@ Partial Class FMcalc
     Friend WithEvents btn3 As System.Windows.Forms.Button
     Friend WithEvents btn2 As System.Windows.Forms.Button
     Friend WithEvents btn1 As System.Windows.Forms.Button
-    Friend WithEvents Button9 As System.Windows.Forms.Button
+    Friend WithEvents btnPoint As System.Windows.Forms.Button
     Friend WithEvents btn0 As System.Windows.Forms.Button
     Friend WithEvents btnMultiply As System.Windows.Forms.Button
     Friend WithEvents btnsm As System.Windows.Forms.Button
