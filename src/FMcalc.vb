@@ -237,7 +237,7 @@ Public Class FMcalc
         Dim test() As String
         test = analyze(strInput(intCalCnts))
         Dim minus(test.GetUpperBound(0)) As Double
-        Dim strtest() As Double
+        Dim stack() As Double
         Dim columnNo As Integer
         Dim icalc As Integer
         Dim target01() As String
@@ -283,10 +283,10 @@ Public Class FMcalc
             ElseIf cmds.GetUpperBound(0) > 1 Then
                 rbcnt = 0
                 ' ReDim without Preserve zeroes the stack for each term. Pushes start at index 1,
-                ' so strtest(0) stays 0.
-                ReDim strtest(cmds.GetUpperBound(0))
-                ' In postfix, numbers push onto strtest(1..rbcnt) and each operator folds the top
-                ' two into strtest(rbcnt - 1). "2 3 ×" ends with strtest(1) = 6 and rbcnt = 1.
+                ' so stack(0) stays 0.
+                ReDim stack(cmds.GetUpperBound(0))
+                ' In postfix, numbers push onto stack(1..rbcnt) and each operator folds the top
+                ' two into stack(rbcnt - 1). "2 3 ×" ends with stack(1) = 6 and rbcnt = 1.
                 For i = 1 To cmds.GetUpperBound(0)
                     Select Case getPriority(cmds(i))
                         Case 3
@@ -295,7 +295,7 @@ Public Class FMcalc
                                 Exit Sub
                             End If
                             rbcnt = rbcnt + 1
-                            strtest(rbcnt) = CDbl(cmds(i))
+                            stack(rbcnt) = CDbl(cmds(i))
                         Case 2
                             If rbcnt < 2 Then
                                 MsgBox("数式がおかしいです。")
@@ -303,11 +303,11 @@ Public Class FMcalc
                             End If
                             Select Case cmds(i)
                                 Case "×", "*"
-                                    strtest(rbcnt - 1) = strtest(rbcnt - 1) * strtest(rbcnt)
+                                    stack(rbcnt - 1) = stack(rbcnt - 1) * stack(rbcnt)
                                 Case "÷", "/"
                                     ' This is Double division, so dividing by zero yields Infinity
                                     ' or NaN rather than an exception, and that value is printed.
-                                    strtest(rbcnt - 1) = strtest(rbcnt - 1) / strtest(rbcnt)
+                                    stack(rbcnt - 1) = stack(rbcnt - 1) / stack(rbcnt)
                             End Select
                             rbcnt = rbcnt - 1
                         Case 1
@@ -317,19 +317,19 @@ Public Class FMcalc
                             End If
                             Select Case cmds(i)
                                 Case "＋", "+"
-                                    strtest(rbcnt - 1) = strtest(rbcnt - 1) + strtest(rbcnt)
+                                    stack(rbcnt - 1) = stack(rbcnt - 1) + stack(rbcnt)
                                 Case "－", "-"
-                                    ' With one operand the left side is strtest(0) = 0. For "5-3"
+                                    ' With one operand the left side is stack(0) = 0. For "5-3"
                                     ' typed on the keyboard, the term "-3" gives 0 - 3, and the
                                     ' total is 2.
-                                    strtest(rbcnt - 1) = strtest(rbcnt - 1) - strtest(rbcnt)
+                                    stack(rbcnt - 1) = stack(rbcnt - 1) - stack(rbcnt)
                             End Select
                             rbcnt = rbcnt - 1
                     End Select
                 Next
-                ' strtest(rbcnt) is the term's value. rbcnt is 1 normally and 0 after a leading
+                ' stack(rbcnt) is the term's value. rbcnt is 1 normally and 0 after a leading
                 ' unary sign.
-                minus(fCnt) = minus(fCnt) * strtest(rbcnt)
+                minus(fCnt) = minus(fCnt) * stack(rbcnt)
             Else
                 If IsNumeric(cmds(1)) = True Then
                     minus(fCnt) = minus(fCnt) * CDbl(cmds(1))
