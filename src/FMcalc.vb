@@ -234,29 +234,29 @@ Public Class FMcalc
     End Sub
 
     Private Sub calculate()
-        Dim test() As String
-        test = analyze(strInput(intCalCnts))
-        Dim minus(test.GetUpperBound(0)) As Double
+        Dim terms() As String
+        terms = analyze(strInput(intCalCnts))
+        Dim minus(terms.GetUpperBound(0)) As Double
         Dim stack() As Double
         Dim columnNo As Integer
         Dim icalc As Integer
-        Dim target01() As String
+        Dim tokens() As String
         Dim cmds() As String
         Dim rb As Integer
         '符号処理　for文
-        For icalc = 1 To test.GetUpperBound(0)
-            columnNo = Len(test(icalc))
+        For icalc = 1 To terms.GetUpperBound(0)
+            columnNo = Len(terms(icalc))
             ' Only the full-width signs are stripped here. An ASCII "-" typed on the keyboard
             ' stays in the term and is evaluated by the stack below.
-            If Mid(test(icalc), 1, 1) = "－" Then       '－の数字に片寄る処理
-                test(icalc) = Mid(test(icalc), 2, columnNo)
+            If Mid(terms(icalc), 1, 1) = "－" Then       '－の数字に片寄る処理
+                terms(icalc) = Mid(terms(icalc), 2, columnNo)
                 ' minus() first holds each term's sign as ±1 and later the signed term value; the
                 ' values are summed at the end. For "1＋2×3" the terms give 1 and 6, and the sum is
                 ' 7.
                 minus(icalc) = -1
             Else
-                If Mid(test(icalc), 1, 1) = "＋" Then    '＋の処理は分断に必要ないので文字削除
-                    test(icalc) = Mid(test(icalc), 2, columnNo)
+                If Mid(terms(icalc), 1, 1) = "＋" Then    '＋の処理は分断に必要ないので文字削除
+                    terms(icalc) = Mid(terms(icalc), 2, columnNo)
                 End If
                 minus(icalc) = 1
             End If
@@ -266,11 +266,11 @@ Public Class FMcalc
             Exit Sub
         End If
         Dim fCnt As Integer
-        For fCnt = 1 To test.GetUpperBound(0)
-            target01 = factor(test(fCnt))       '分離した数値を因数分解
-            If target01 Is Nothing Then Exit Sub
-            rb = target01.GetUpperBound(0)
-            cmds = RPnotation(target01)          '因数分解した数を逆ポーランドにする
+        For fCnt = 1 To terms.GetUpperBound(0)
+            tokens = factor(terms(fCnt))       '分離した数値を因数分解
+            If tokens Is Nothing Then Exit Sub
+            rb = tokens.GetUpperBound(0)
+            cmds = RPnotation(tokens)          '因数分解した数を逆ポーランドにする
             Dim rbcnt As Integer
             Dim i As Integer
             If cmds Is Nothing OrElse cmds.GetUpperBound(0) = 0 Then
@@ -341,7 +341,7 @@ Public Class FMcalc
         Next
         '結果の出力
         dblRslt(intCalCnts) = 0
-        For icalc = 1 To test.GetUpperBound(0)
+        For icalc = 1 To terms.GetUpperBound(0)
             dblRslt(intCalCnts) = dblRslt(intCalCnts) + minus(icalc)
         Next
         ' The result line is appended to the same slot, and then intCalCnts moves to a fresh empty
