@@ -242,7 +242,6 @@ Public Class FMcalc
         Dim icalc As Integer
         Dim tokens() As String
         Dim cmds() As String
-        Dim rb As Integer
         '符号処理　for文
         For icalc = 1 To terms.GetUpperBound(0)
             columnNo = Len(terms(icalc))
@@ -269,7 +268,6 @@ Public Class FMcalc
         For fCnt = 1 To terms.GetUpperBound(0)
             tokens = factor(terms(fCnt))       '分離した数値を因数分解
             If tokens Is Nothing Then Exit Sub
-            rb = tokens.GetUpperBound(0)
             cmds = RPnotation(tokens)          '因数分解した数を逆ポーランドにする
             Dim rbcnt As Integer
             Dim i As Integer
