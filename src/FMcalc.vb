@@ -183,8 +183,7 @@ Public Class FMcalc
     Private Sub btnFblacket_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFblacket.Click
         strInput(intCalCnts) = Mid(strInput(intCalCnts), 1, intCaret) + "(" + Mid(strInput(intCalCnts), intCaret + 1, txtDisplay.Text.Length)
         txtDisplay.Text = strInput(intCalCnts)
-        ' Len("1") is 1, the same as the length of "(".
-        intCaret = intCaret + Len("1")
+        intCaret = intCaret + Len("(")
         txtDisplay.SelectionStart = intCaret
         txtDisplay.Focus()
 
@@ -193,7 +192,7 @@ Public Class FMcalc
     Private Sub btnBblacket_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBblacket.Click
         strInput(intCalCnts) = Mid(strInput(intCalCnts), 1, intCaret) + ")" + Mid(strInput(intCalCnts), intCaret + 1, txtDisplay.Text.Length)
         txtDisplay.Text = strInput(intCalCnts)
-        intCaret = intCaret + Len("1")
+        intCaret = intCaret + Len(")")
         txtDisplay.SelectionStart = intCaret
         txtDisplay.Focus()
     End Sub
