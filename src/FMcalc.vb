@@ -160,7 +160,7 @@ Public Class FMcalc
 
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPoint.Click
+    Private Sub btnPoint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPoint.Click
         strInput(intCalCnts) = Mid(strInput(intCalCnts), 1, intCaret) + "." + Mid(strInput(intCalCnts), intCaret + 1, txtDisplay.Text.Length)
         txtDisplay.Text = strInput(intCalCnts)
         intCaret = intCaret + Len(".")
